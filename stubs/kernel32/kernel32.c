@@ -1,33 +1,15 @@
 /*
  * Stand-in for the two INI functions of the Windows kernel32 library that ArchiveToolGUI calls
- * (WindowsAPI.NativeMethods, Declare Unicode). Built as libkernel32.so beside ArchiveToolGUI.exe,
- * where Mono finds it. Strings arrive as UTF-16; the file is kept as UTF-8 text. A '\' in the
- * path is a path separator. Sections and keys compare without case, as on Windows.
+ * (WindowsAPI.NativeMethods). Built as libkernel32.so beside ArchiveToolGUI.exe, where Mono finds
+ * it. VB's Declare passes a String as VBByRefStr, which Mono hands over as UTF-8 whatever the
+ * charset; the value comes back in a UTF-16 buffer. The file is UTF-8 text. A '\' in the path is
+ * a path separator. Sections and keys compare without case, as on Windows.
  */
 #include <ctype.h>
 #include <stdint.h>
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
-
-/* UTF-16 to a new UTF-8 string. */
-static char *to_utf8(const uint16_t *s)
-{
-    size_t n = 0, i = 0;
-    while (s && s[n]) n++;
-    char *out = malloc(n * 3 + 1), *p = out;
-    for (; s && i < n; i++) {
-        uint32_t c = s[i];
-        if (c >= 0xD800 && c < 0xDC00 && i + 1 < n && s[i + 1] >= 0xDC00 && s[i + 1] < 0xE000)
-            c = 0x10000 + ((c - 0xD800) << 10) + (s[++i] - 0xDC00);
-        if (c < 0x80) *p++ = (char)c;
-        else if (c < 0x800) { *p++ = 0xC0 | c >> 6; *p++ = 0x80 | (c & 0x3F); }
-        else if (c < 0x10000) { *p++ = 0xE0 | c >> 12; *p++ = 0x80 | (c >> 6 & 0x3F); *p++ = 0x80 | (c & 0x3F); }
-        else { *p++ = 0xF0 | c >> 18; *p++ = 0x80 | (c >> 12 & 0x3F); *p++ = 0x80 | (c >> 6 & 0x3F); *p++ = 0x80 | (c & 0x3F); }
-    }
-    *p = 0;
-    return out;
-}
 
 /* Copies UTF-8 text of length len into a UTF-16 buffer of size chars; returns the count copied. */
 static int to_utf16(const char *s, size_t len, uint16_t *buf, int size)
@@ -53,9 +35,9 @@ static int to_utf16(const char *s, size_t len, uint16_t *buf, int size)
     return n;
 }
 
-static char *file_path(const uint16_t *path)
+static char *file_path(const char *path)
 {
-    char *p = to_utf8(path), *q;
+    char *p = strdup(path), *q;
     for (q = p; *q; q++) if (*q == '\\') *q = '/';
     return p;
 }
@@ -119,31 +101,25 @@ static int next_line(const char **pos, const char *end, const char *section, con
     return 1;
 }
 
-int GetPrivateProfileString(const uint16_t *sSection, const uint16_t *sKey, const uint16_t *sDefault,
-                            uint16_t *oRetVal, int nSize, const uint16_t *sFilePath)
+int GetPrivateProfileString(const char *section, const char *key, const char *sDefault,
+                            uint16_t *oRetVal, int nSize, const char *sFilePath)
 {
-    char *path = file_path(sFilePath), *section = to_utf8(sSection), *key = to_utf8(sKey);
+    char *path = file_path(sFilePath);
     size_t len;
-    char *data = read_all(path, &len), *def;
+    char *data = read_all(path, &len);
     const char *pos = data, *end = data + len;
     int in_section = 0, n = -1;
     ini_line l;
     while (data && next_line(&pos, end, section, key, &in_section, &l))
         if (l.is_key) { n = to_utf16(l.vb, l.ve - l.vb, oRetVal, nSize); break; }
-    if (n < 0) {
-        def = to_utf8(sDefault);
-        n = to_utf16(def, strlen(def), oRetVal, nSize);
-        free(def);
-    }
-    free(data); free(path); free(section); free(key);
+    if (n < 0) n = to_utf16(sDefault, strlen(sDefault), oRetVal, nSize);
+    free(data); free(path);
     return n;
 }
 
-int WritePrivateProfileString(const uint16_t *sSection, const uint16_t *sKey, const uint16_t *sValue,
-                              const uint16_t *sFilePath)
+int WritePrivateProfileString(const char *section, const char *key, const char *value, const char *sFilePath)
 {
-    char *path = file_path(sFilePath), *section = to_utf8(sSection), *key = to_utf8(sKey);
-    char *value = to_utf8(sValue);
+    char *path = file_path(sFilePath);
     size_t len;
     char *data = read_all(path, &len);
     const char *pos = data, *end = data + len, *cut = NULL, *rest = NULL;
@@ -166,6 +142,6 @@ int WritePrivateProfileString(const uint16_t *sSection, const uint16_t *sKey, co
         fwrite(rest, 1, end - rest, f);
         ok = fclose(f) == 0;
     }
-    free(data); free(path); free(section); free(key); free(value);
+    free(data); free(path);
     return ok;
 }
