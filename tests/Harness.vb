@@ -51,12 +51,13 @@ Friend Module Harness
     End Function
 
     ''' <summary>
-    ''' The main form (a new one when none is given) as the program has it after Settings and
-    ''' File > Open: the stand-in as the tool, the archive listed.
+    ''' The main form (a new one when none is given), shown, as the program has it after Settings
+    ''' and File > Open: the stand-in as the tool, the archive listed.
     ''' </summary>
     Function OpenArchive(sArchive As String, Optional hForm As MainForm = Nothing) As MainForm
         MiscFunctions.IniWrite(IniPath, "Settings", "ArchiveToolExePath", ToolPath)
         hForm = If(hForm, New MainForm())
+        hForm.Show()
         SetField(hForm, "xSelectedArchivePath", sArchive)
         Invoke(hForm, "InitializeControls", True)
         Return hForm

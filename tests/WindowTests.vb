@@ -66,7 +66,6 @@ Public Class WindowTests
     <Fact>
     Sub ExitAsksOnlyWhenAnArchiveIsOpen()
         Dim hForm As MainForm = OpenArchive(ArchiveOf("a.txt"))
-        hForm.Show()
         Assert.Equal({"Exit: Exit the application?"}, Answering("No", Sub() hForm.ExitToolStripMenuItem.PerformClick()))
         Assert.True(hForm.Visible)
         Answering("Yes", Sub() hForm.ExitToolStripMenuItem.PerformClick())
