@@ -69,7 +69,9 @@ Public Class MiscFunctions
 
         Using hProcess As New Process()
             hProcess.StartInfo.FileName = sFileName
-            hProcess.StartInfo.Arguments = sArguments
+            ' Where '/' separates paths (Mono on Unix), the arguments are split by shell rules and a
+            ' '\' escapes the next character, so each '\' is doubled to reach the program as it is.
+            hProcess.StartInfo.Arguments = If(Path.DirectorySeparatorChar = "/"c, sArguments.Replace("\", "\\"), sArguments)
             hProcess.StartInfo.WorkingDirectory = sWorkingDirectory
             hProcess.StartInfo.CreateNoWindow = True
             hProcess.StartInfo.RedirectStandardError = True

@@ -50,14 +50,19 @@ Friend Module Harness
         Return Path.GetFullPath("test.arc")
     End Function
 
-    ''' <summary>
-    ''' The main form (a new one when none is given), shown, as the program has it after Settings
-    ''' and File > Open: the stand-in as the tool, the archive listed.
-    ''' </summary>
-    Function OpenArchive(sArchive As String, Optional hForm As MainForm = Nothing) As MainForm
+    ''' <summary>The main form (a new one when none is given), shown, with the stand-in set as the tool.</summary>
+    Function Configured(Optional hForm As MainForm = Nothing) As MainForm
         MiscFunctions.IniWrite(IniPath, "Settings", "ArchiveToolExePath", ToolPath)
         hForm = If(hForm, New MainForm())
         hForm.Show()
+        Return hForm
+    End Function
+
+    ''' <summary>
+    ''' The configured main form as the program has it after File > Open: the archive listed.
+    ''' </summary>
+    Function OpenArchive(sArchive As String, Optional hForm As MainForm = Nothing) As MainForm
+        hForm = Configured(hForm)
         SetField(hForm, "xSelectedArchivePath", sArchive)
         Invoke(hForm, "InitializeControls", True)
         Return hForm
