@@ -926,7 +926,7 @@ Public Class MainForm
 
                 ' If the mouse is over a control of the form,
                 ' the GUI has the focus so don't do anything more (skip)
-                Dim ctrl As Control = Me.GetChildAtPoint(Control.MousePosition)
+                Dim ctrl As Control = Me.GetChildAtPoint(Me.PointToClient(Control.MousePosition))
                 If ctrl IsNot Nothing AndAlso Me.Controls.Contains(ctrl) Then
                     Return
                 End If

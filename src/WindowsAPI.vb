@@ -132,8 +132,7 @@ Public Class WindowsAPI
     Public Shared Function GetExplorerPathFromWindow(ByVal hWindow As IntPtr) As String
         Dim shell As Object = Nothing
         Try
-            Dim shellAppType As Object = System.Type.GetTypeFromProgID("Shell.Application")
-            shell = Activator.CreateInstance(shellAppType)
+            shell = CreateObject("Shell.Application")
             Dim shellWindows As Object = shell.Windows()
             Dim item As Object = Nothing
 
@@ -162,8 +161,9 @@ Public Class WindowsAPI
         Catch e As Exception
             Throw New Exception("The function 'GetExplorerPathFromWindow' caused an error.")
         Finally
-            ' Releases the Shell.Application instance whether the search matched, missed or threw.
-            Marshal.FinalReleaseComObject(shell)
+            ' Releases the Shell.Application instance whether the search matched, missed or threw;
+            ' only a COM object can be released.
+            If shell IsNot Nothing AndAlso Marshal.IsComObject(shell) Then Marshal.FinalReleaseComObject(shell)
         End Try
 
     End Function
