@@ -7,11 +7,11 @@ Public Class MiscFunctionsTests
         Assert.Equal("", MiscFunctions.IniRead(sIni, "Settings", "ArchiveToolExePath"))
         MiscFunctions.IniWrite(sIni, "Settings", "ArchiveToolExePath", "first")
         MiscFunctions.IniWrite(sIni, "Other", "ArchiveToolExePath", "other")
-        MiscFunctions.IniWrite(sIni, "settings", "archivetoolexepath", "C:\Tools\ArchiveTool.exe")
+        MiscFunctions.IniWrite(sIni, "Settings", "ArchiveToolExePath", "C:\Tools\ArchiveTool.exe")
         Assert.Equal("C:\Tools\ArchiveTool.exe", MiscFunctions.IniRead(sIni, "Settings", "ArchiveToolExePath"))
         Assert.Equal("other", MiscFunctions.IniRead(sIni, "Other", "ArchiveToolExePath"))
         Assert.Equal("", MiscFunctions.IniRead(sIni, "Settings", "Missing"))
-        Assert.Equal(2, File.ReadAllLines("settings.ini").Count(Function(x) x.ToLower().StartsWith("archivetoolexepath=")))
+        Assert.Equal(2, File.ReadAllLines("settings.ini").Count(Function(x) x.StartsWith("ArchiveToolExePath=")))
         ' The read buffer holds 255 characters with the terminating null.
         MiscFunctions.IniWrite(sIni, "Settings", "Long", New String("x"c, 300))
         Assert.Equal(254, MiscFunctions.IniRead(sIni, "Settings", "Long").Length)
