@@ -8,7 +8,7 @@ Public Class WindowsAPI
     Public Class NativeMethods
 
         Friend Declare Unicode Function FindWindow Lib "user32.dll" _
-            Alias "FindWindow" ( _
+            Alias "FindWindowW" ( _
                         ByVal lpClassName As String, _
                         ByVal lpWindowName As String) As IntPtr
 
@@ -22,7 +22,7 @@ Public Class WindowsAPI
             Alias "GetKeyState" (ByVal nVirtKey As WindowsAPI.VirtualKeyStates) As Short
 
         Friend Declare Unicode Function GetWindowText Lib "user32.dll" _
-            Alias "GetWindowText" ( _
+            Alias "GetWindowTextW" ( _
                         ByVal hWindow As IntPtr, _
                         <Out()> ByVal lpString As String, _
                         ByVal nMaxCount As Integer) As Integer
@@ -30,19 +30,19 @@ Public Class WindowsAPI
         Friend Declare Function SetWindowPos Lib "user32.dll" _
            Alias "SetWindowPos" ( _
                 ByVal hWnd As IntPtr, _
+                ByVal hWindInsertAfter As IntPtr, _
                 ByVal nPosX As Integer, _
                 ByVal nPosY As Integer, _
                 ByVal nWidth As Integer, _
                 ByVal nHeight As Integer, _
-                ByVal nFlags As UInteger, _
-                Optional ByVal hWindInsertAfter As IntPtr = Nothing) As Boolean
+                ByVal nFlags As UInteger) As Boolean
 
         Friend Declare Function MoveWindow Lib "user32.dll" Alias "MoveWindow" (ByVal hWnd As IntPtr, ByVal nPosX As Integer, ByVal nPosY As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal bRepaint As Boolean) As Boolean
 
 
         ' http://msdn.microsoft.com/en-us/library/windows/desktop/ms724591(v=vs.85).aspx
         Friend Declare Unicode Function WritePrivateProfileString Lib "kernel32" _
-                Alias "WritePrivateProfileString" ( _
+                Alias "WritePrivateProfileStringW" ( _
                             ByVal sSection As String, _
                             ByVal sKey As String, _
                             ByVal sValue As String, _
@@ -50,7 +50,7 @@ Public Class WindowsAPI
 
         ' http://msdn.microsoft.com/en-us/library/windows/desktop/ms724585(v=vs.85).aspx
         Friend Declare Unicode Function GetPrivateProfileString Lib "kernel32" _
-         Alias "GetPrivateProfileString" ( _
+         Alias "GetPrivateProfileStringW" ( _
          ByVal sSection As String, _
          ByVal sKey As String, _
          ByVal sDefault As String, _

@@ -101,7 +101,7 @@ static int next_line(const char **pos, const char *end, const char *section, con
     return 1;
 }
 
-int GetPrivateProfileString(const char *section, const char *key, const char *sDefault,
+int GetPrivateProfileStringW(const char *section, const char *key, const char *sDefault,
                             uint16_t *oRetVal, int nSize, const char *sFilePath)
 {
     char *path = file_path(sFilePath);
@@ -117,7 +117,7 @@ int GetPrivateProfileString(const char *section, const char *key, const char *sD
     return n;
 }
 
-int WritePrivateProfileString(const char *section, const char *key, const char *value, const char *sFilePath)
+int WritePrivateProfileStringW(const char *section, const char *key, const char *value, const char *sFilePath)
 {
     char *path = file_path(sFilePath);
     size_t len;

@@ -52,7 +52,7 @@ intptr_t GetForegroundWindow(void)
 /* Gives the window's title (at most nMaxCount - 1 characters) and returns its length, 0 when it
  * has none. The VB declaration takes lpString as <Out()> ByVal String, which comes out as an out
  * parameter: Mono passes the address of a string pointer and frees the UTF-16 copy set there. */
-int GetWindowText(intptr_t hWindow, uint16_t **lpString, int nMaxCount)
+int GetWindowTextW(intptr_t hWindow, uint16_t **lpString, int nMaxCount)
 {
     Display *d = display();
     char *name = NULL;
