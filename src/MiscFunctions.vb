@@ -26,14 +26,13 @@ Public Class MiscFunctions
 
         Dim sAppend As String
         Dim sQuotedFileName As String = QuoteString(sFileName)
-        ' This is the caller's array, not a copy, so the caller's elements are replaced in place
-        ' by their quoted forms.
-        Dim sQuotedArguments As String() = aArguments
+        ' A copy, so the caller's elements are left as they were.
+        Dim sQuotedArguments As String() = aArguments.Clone()
         Dim I As Integer
 
         For I = 0 To sQuotedArguments.Count - 1
 
-            sQuotedArguments(I) = QuoteString(sQuotedArguments(I))
+            If sQuotedArguments(I) IsNot Nothing Then sQuotedArguments(I) = QuoteString(sQuotedArguments(I))
 
         Next
 
@@ -79,14 +78,15 @@ Public Class MiscFunctions
             hProcess.StartInfo.RedirectStandardOutput = True
             hProcess.StartInfo.UseShellExecute = False
             hProcess.Start()
+            ' Standard error is read off and dropped, so the program never stalls on a full pipe.
+            hProcess.BeginErrorReadLine()
 
             Dim sData As String
 
             sData = hProcess.StandardOutput.ReadLine()
 
-            ' Reading stops at end of stream or at the first empty line, so output after a blank
-            ' line is not returned.
-            Do Until String.IsNullOrEmpty(sData)
+            ' Reading stops at end of stream only; blank lines are kept.
+            Do Until sData Is Nothing
 
                 sOutput &= sData & Environment.NewLine
 
@@ -107,12 +107,12 @@ Public Class MiscFunctions
 
         Dim sAppend As String
         Dim sQuotedFileName As String = QuoteString(sFileName)
-        Dim sQuotedArguments As String() = aArguments
+        Dim sQuotedArguments As String() = aArguments.Clone()
         Dim I As Integer
 
         For I = 0 To sQuotedArguments.Count - 1
 
-            sQuotedArguments(I) = QuoteString(sQuotedArguments(I))
+            If sQuotedArguments(I) IsNot Nothing Then sQuotedArguments(I) = QuoteString(sQuotedArguments(I))
 
         Next
 
@@ -186,8 +186,8 @@ Public Class MiscFunctions
 
         Dim aList As New List(Of String)
 
-        ' ASCII encoding turns any non-ASCII character into '?'.
-        Using hStream As New MemoryStream(Encoding.ASCII.GetBytes(sInputString))
+        ' UTF-8, which the StreamReader reads back, keeps every character.
+        Using hStream As New MemoryStream(Encoding.UTF8.GetBytes(sInputString))
 
             Dim hStreamReader As New StreamReader(hStream)
 

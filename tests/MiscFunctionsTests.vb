@@ -27,8 +27,15 @@ Public Class MiscFunctionsTests
     <Fact>
     Sub StringToListDropsBlankLinesAndSortsOnRequest()
         Dim sText As String = "b/2.txt" & vbCrLf & vbCrLf & "a/1.txt" & vbLf & "é" & vbNullChar & vbCrLf
-        Assert.Equal({"b/2.txt", "a/1.txt", "?"}, MiscFunctions.StringToList(sText).ToArray())
-        Assert.Equal({"?", "a/1.txt", "b/2.txt"}, MiscFunctions.StringToList(sText, True).ToArray())
+        Assert.Equal({"b/2.txt", "a/1.txt", "é"}, MiscFunctions.StringToList(sText).ToArray())
+        Assert.Equal({"a/1.txt", "b/2.txt", "é"}, MiscFunctions.StringToList(sText, True).ToArray())
+    End Sub
+
+    <Fact>
+    Sub RunProcessReturnsAllOutputPastBlankLinesAndAFullErrorPipe()
+        Dim hRun As Task(Of String) = Task.Run(Function() MiscFunctions.RunProcess("sh", "-c ""head -c 200000 /dev/zero >&2; echo a; echo; echo b""", ""))
+        Assert.True(hRun.Wait(20000))
+        Assert.Equal("a" & Environment.NewLine & Environment.NewLine & "b" & Environment.NewLine, hRun.Result)
     End Sub
 
     <Fact>
@@ -38,7 +45,7 @@ Public Class MiscFunctionsTests
         MiscFunctions.CreateNewArchive("test.arc")
         Dim aArguments As String() = {"test.arc", "-add", "my ""file"".txt", "", "9"}
         MiscFunctions.RunProcess(ToolPath, aArguments, "")
-        Assert.Equal("""my file.txt""", aArguments(2))
+        Assert.Equal("my ""file"".txt", aArguments(2))
         Assert.Equal({"my file.txt"}, MiscFunctions.StringToList(ArchiveTool.List(ToolPath, "test.arc")).ToArray())
     End Sub
 
