@@ -342,12 +342,12 @@ Public Class MainForm
             Try
                 Dim selfn As String = MiscFunctions.GetOpenFileName("Select file to add...", "", "All Files (*.*)|*.*", _
                                       System.Windows.Forms.Application.StartupPath)
-                Dim fileName As String = New FileInfo(selfn).Name
+                Dim fileName As String = New FileInfo(selfn).FullName
                 ' Check file
                 If File.Exists(fileName) Then
 
-                    ' Compress file
-                    ArchiveTool.Add(xArchiveToolExePath, xSelectedArchivePath, fileName, "", "9")
+                    ' Compress file, stored under its own name
+                    ArchiveTool.Add(xArchiveToolExePath, xSelectedArchivePath, fileName, Path.GetDirectoryName(fileName), "9")
 
                     ' Reinitialize controls
                     InitializeControls(True)
@@ -368,12 +368,12 @@ Public Class MainForm
         If File.Exists(xSelectedArchivePath) Then
             Try
                 Dim dir As String = MiscFunctions.GetFolderSelectedPath("Select folder to add...", System.Windows.Forms.Application.StartupPath, True)
-                Dim folder As String = New DirectoryInfo(dir).Name
+                Dim folder As String = New DirectoryInfo(dir).FullName
                 ' Check folder
                 If Directory.Exists(folder) Then
 
-                    ' Compress folder
-                    ArchiveTool.Add(xArchiveToolExePath, xSelectedArchivePath, folder, "", "9")
+                    ' Compress folder, stored under its own name
+                    ArchiveTool.Add(xArchiveToolExePath, xSelectedArchivePath, folder, Path.GetDirectoryName(folder), "9")
 
                     ' Reinitialize controls
                     InitializeControls(True)
@@ -609,13 +609,13 @@ Public Class MainForm
         If ListView1.SelectedItems.Count > 0 Then
             Try
                 Dim dir As String = MiscFunctions.GetFolderSelectedPath("Select folder to replace...", System.Windows.Forms.Application.StartupPath, True)
-                Dim folder As String = New DirectoryInfo(dir).Name
+                Dim folder As String = New DirectoryInfo(dir).FullName
                 ' Check folder
                 If Directory.Exists(folder) Then
 
                     ' Replace folder
                     ArchiveTool.Replace(xArchiveToolExePath, xSelectedArchivePath, folder, _
-                                        "", "9")
+                                        Path.GetDirectoryName(folder), "9")
 
                     ' Reinitialize controls
                     InitializeControls(True)
@@ -664,13 +664,13 @@ Public Class MainForm
         If ListView1.SelectedItems.Count > 0 Then
             Try
                 Dim dir As String = MiscFunctions.GetFolderSelectedPath("Select folder to update...", System.Windows.Forms.Application.StartupPath, True)
-                Dim folder As String = New DirectoryInfo(dir).Name
+                Dim folder As String = New DirectoryInfo(dir).FullName
                 ' Check folder
                 If Directory.Exists(folder) Then
 
                     ' Update folder
                     ArchiveTool.Update(xArchiveToolExePath, xSelectedArchivePath, folder, _
-                                        "", "9")
+                                        Path.GetDirectoryName(folder), "9")
 
                     ' Reinitialize controls
                     InitializeControls(True)
@@ -792,18 +792,18 @@ Public Class MainForm
 
                             ' Compress all the dropped files/folders
                             For index As Integer = 0 To dropdata.Count - 1
-                                If Directory.Exists(New DirectoryInfo(dropdata(index)).Name) Then
-                                    fileName = New DirectoryInfo(dropdata(index)).Name
-                                ElseIf File.Exists(New FileInfo(dropdata(index)).Name) Then
-                                    fileName = New FileInfo(dropdata(index)).Name
+                                If Directory.Exists(New DirectoryInfo(dropdata(index)).FullName) Then
+                                    fileName = New DirectoryInfo(dropdata(index)).FullName
+                                ElseIf File.Exists(New FileInfo(dropdata(index)).FullName) Then
+                                    fileName = New FileInfo(dropdata(index)).FullName
                                 Else
                                     ' Entries that pass neither test are skipped and are not
                                     ' counted in i.
                                     Continue For
                                 End If
 
-                                ' Compress
-                                ArchiveTool.Add(xArchiveToolExePath, xSelectedArchivePath, fileName, "", "9")
+                                ' Compress, stored under its own name
+                                ArchiveTool.Add(xArchiveToolExePath, xSelectedArchivePath, fileName, Path.GetDirectoryName(fileName), "9")
 
                                 i = i + 1
                                 Application.DoEvents()

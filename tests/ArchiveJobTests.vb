@@ -41,14 +41,18 @@ Public Class ArchiveJobTests
     End Sub
 
     <Fact>
-    Sub AddStoresAFileOrAFolderOfTheArchiveRoot()
+    Sub AddStoresAFileOrAFolderUnderItsOwnName()
         Using hForm As MainForm = OpenArchive(ArchiveOf())
             MakeFiles("a.txt", "docs/b.txt", "docs/sub/c.txt")
-            Dim aBoxes As List(Of String) = Answering("OK", Sub() hForm.AddFileToolStripMenuItem.PerformClick(), Path.GetFullPath("a.txt"))
+            Dim sFile As String = Path.GetFullPath("a.txt")
+            Dim sDocs As String = Path.GetFullPath("docs")
+            ' Both lie outside the working directory.
+            NewWorkFolder()
+            Dim aBoxes As List(Of String) = Answering("OK", Sub() hForm.AddFileToolStripMenuItem.PerformClick(), sFile)
             Assert.Equal({"Select file to add...: ", "Add: Add complete."}, aBoxes)
             Assert.Equal({"a.txt"}, Items(hForm))
-            ArchiveTool.Add(ToolPath, "test.arc", "docs", "", "9")
-            Invoke(hForm, "InitializeControls", True)
+            aBoxes = Answering("OK", Sub() hForm.AddFolderToolStripMenuItem.PerformClick(), sDocs)
+            Assert.Equal({"Browse For Folder: ", "Add: Add complete."}, aBoxes)
             Assert.Equal({"a.txt", "docs/b.txt", "docs/sub/c.txt"}, Items(hForm))
         End Using
     End Sub
@@ -84,7 +88,8 @@ Public Class ArchiveJobTests
 
     <Fact>
     Sub ReplaceStoresTheLocalFileAgain()
-        Using hForm As MainForm = OpenArchive(ArchiveOf("a.txt", "docs/b.txt"))
+        Dim sArchive As String = ArchiveOf("a.txt", "docs/b.txt")
+        Using hForm As MainForm = OpenArchive(sArchive)
             File.WriteAllText("a.txt", "new data")
             hForm.ListView1.Items(0).Selected = True
             Dim aBoxes As List(Of String) = Answering("OK", Sub() hForm.ReplaceFileToolStripMenuItem.PerformClick(), Path.GetFullPath("a.txt"))
@@ -92,6 +97,15 @@ Public Class ArchiveJobTests
             Assert.Equal({"docs/b.txt", "a.txt"}, Items(hForm))
             ArchiveTool.Extract(ToolPath, "test.arc", "out", "a.txt")
             Assert.Equal("new data", File.ReadAllText("out/a.txt"))
+            ' A folder that lies outside the working directory.
+            File.WriteAllText("docs/b.txt", "new b")
+            Dim sDocs As String = Path.GetFullPath("docs")
+            NewWorkFolder()
+            hForm.ListView1.Items(0).Selected = True
+            aBoxes = Answering("OK", Sub() hForm.ReplaceFolderToolStripMenuItem.PerformClick(), sDocs)
+            Assert.Equal({"Browse For Folder: ", "Replace: Replace complete."}, aBoxes)
+            ArchiveTool.Extract(ToolPath, sArchive, "out", "docs/b.txt")
+            Assert.Equal("new b", File.ReadAllText("out/docs/b.txt"))
         End Using
     End Sub
 
@@ -102,7 +116,14 @@ Public Class ArchiveJobTests
         File.SetLastWriteTimeUtc("docs/b.txt", DateTime.UtcNow.AddMinutes(1))
         File.WriteAllText("docs/sub/c.txt", "older")
         File.SetLastWriteTimeUtc("docs/sub/c.txt", DateTime.UtcNow.AddDays(-1))
-        ArchiveTool.Update(ToolPath, sArchive, "docs", "", "9")
+        Dim sDocs As String = Path.GetFullPath("docs")
+        ' The folder lies outside the working directory.
+        NewWorkFolder()
+        Using hForm As MainForm = OpenArchive(sArchive)
+            hForm.ListView1.Items(0).Selected = True
+            Dim aBoxes As List(Of String) = Answering("OK", Sub() hForm.UpdateFolderToolStripMenuItem.PerformClick(), sDocs)
+            Assert.Equal({"Browse For Folder: ", "Update: Update complete."}, aBoxes)
+        End Using
         ArchiveTool.Extract(ToolPath, sArchive, "out")
         Assert.Equal("newer", File.ReadAllText("out/docs/b.txt"))
         Assert.Equal("data of docs/sub/c.txt", File.ReadAllText("out/docs/sub/c.txt"))

@@ -17,8 +17,9 @@ Public Class DragDropTests
             Assert.Empty(Items(hForm))
             Assert.Empty(Answering("OK", Sub() Drop(hForm, New DataObject(DataFormats.FileDrop, {sArchive}))))
             Assert.Equal({"a.txt"}, Items(hForm))
-            ' Only files and folders of the archive root are added.
+            ' Files and folders are added from outside the working directory; a missing one is skipped.
             Dim aDropped As String() = {Path.GetFullPath("b.txt"), Path.GetFullPath("docs"), "/nowhere/x.txt"}
+            NewWorkFolder()
             Dim aBoxes As List(Of String) = Answering("OK", Sub() Drop(hForm, New DataObject(DataFormats.FileDrop, aDropped)))
             Assert.Equal({"Add: Add complete. 2 item(s) added."}, aBoxes)
             Assert.Equal({"a.txt", "b.txt", "docs/c.txt"}, Items(hForm))

@@ -74,9 +74,10 @@ Friend Module Harness
 
     ''' <summary>
     ''' Runs the action; each modal box that opens meanwhile is answered once: a file dialog gets
-    ''' sFileName, then the first of its buttons sButton, OK, Save, Open is clicked; a box still open
-    ''' after its answer, or with none of those buttons, is closed. Returns each box as
-    ''' "caption: message" (a window's message is the text of its text boxes).
+    ''' sFileName, a folder dialog's tree selects it, then the first of its buttons sButton, OK,
+    ''' Save, Open is clicked; a box still open after its answer, or with none of those buttons, is
+    ''' closed. Returns each box as "caption: message" (a window's message is the text of its text
+    ''' boxes).
     ''' </summary>
     Function Answering(sButton As String, hAction As Action, Optional sFileName As String = Nothing) As List(Of String)
         Dim aBoxes As New List(Of String)
@@ -95,6 +96,10 @@ Friend Module Harness
                         Dim hName As ComboBox = hBox.Controls.OfType(Of ComboBox)().FirstOrDefault(
                             Function(x) x.GetType() Is GetType(ComboBox) AndAlso x.DropDownStyle = ComboBoxStyle.DropDown)
                         If hName IsNot Nothing Then hName.Text = sFileName
+                        Dim hTree As TreeView = hBox.Controls.OfType(Of TreeView)().FirstOrDefault()
+                        If hTree IsNot Nothing AndAlso sFileName IsNot Nothing Then
+                            CType(hTree.GetType().GetField("parentDialog", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(hTree), FolderBrowserDialog).SelectedPath = sFileName
+                        End If
                         Dim aButtons As Button() = hBox.Controls.OfType(Of Button)().ToArray()
                         Dim hButton As Button = {sButton, "OK", "Save", "Open"}.Select(
                             Function(t) aButtons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = t)).FirstOrDefault(Function(x) x IsNot Nothing)
