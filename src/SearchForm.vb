@@ -12,7 +12,7 @@ Public NotInheritable Class SearchForm
     End Sub
 
     Private Sub FindNextButton_Click(sender As Object, e As EventArgs) Handles FindNextButton.Click
-        If FindWhatComboBox.Text IsNot Nothing Then
+        If FindWhatComboBox.Text <> "" Then
             Dim matchFound As Boolean
             Dim searchQuery As String
             Dim matchCase As Boolean
@@ -68,7 +68,7 @@ Public NotInheritable Class SearchForm
     End Sub
 
     Private Sub FindAllButton_Click(sender As Object, e As EventArgs) Handles FindAllButton.Click
-        If FindWhatComboBox.Text IsNot Nothing Then
+        If FindWhatComboBox.Text <> "" Then
             Dim searchQuery As String
             Dim matchCase As Boolean
             Dim matchWord As Boolean
