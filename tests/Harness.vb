@@ -74,10 +74,10 @@ Friend Module Harness
 
     ''' <summary>
     ''' Runs the action; each modal box that opens meanwhile is answered once: a file dialog gets
-    ''' sFileName, a folder dialog's tree selects it, then the first of its buttons sButton, OK,
-    ''' Save, Open is clicked; a box still open after its answer, or with none of those buttons, is
-    ''' closed. Returns each box as "caption: message" (a window's message is the text of its text
-    ''' boxes).
+    ''' sFileName, a folder dialog (behind its tree) gets it as SelectedPath, then the first of its
+    ''' buttons sButton, OK, Save, Open is clicked; a box still open after its answer, or with none
+    ''' of those buttons, is closed. Returns each box as "caption: message" (a window's message is
+    ''' the text of its text boxes).
     ''' </summary>
     Function Answering(sButton As String, hAction As Action, Optional sFileName As String = Nothing) As List(Of String)
         Dim aBoxes As New List(Of String)
