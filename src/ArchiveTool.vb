@@ -28,30 +28,22 @@ Public Class ArchiveTool
     ''' always sends level 9.
     ''' </summary>
     Shared Function Add(ByVal sExePath As String, ByVal sArchivePath As String, ByVal sDirectory As String, sBase As String, Optional ByVal sCompression As String = "9") As String
-        Dim sReturn As String = ""
-        sReturn = MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-add", sDirectory, sBase, sCompression}, "")
-        Return sReturn
+        Return MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-add", sDirectory, sBase, sCompression}, "")
     End Function
 
     ''' <summary>
     ''' Replace and Update use the same operand layout as Add. Only the switch differs.
     ''' </summary>
     Shared Function Replace(ByVal sExePath As String, ByVal sArchivePath As String, ByVal sDirectory As String, sBase As String, Optional ByVal sCompression As String = "9") As String
-        Dim sReturn As String = ""
-        sReturn = MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-replace", sDirectory, sBase, sCompression}, "")
-        Return sReturn
+        Return MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-replace", sDirectory, sBase, sCompression}, "")
     End Function
 
     Shared Function Update(ByVal sExePath As String, ByVal sArchivePath As String, ByVal sDirectory As String, sBase As String, Optional ByVal sCompression As String = "9") As String
-        Dim sReturn As String = ""
-        sReturn = MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-update", sDirectory, sBase, sCompression}, "")
-        Return sReturn
+        Return MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-update", sDirectory, sBase, sCompression}, "")
     End Function
 
     Shared Function Remove(ByVal sExePath As String, ByVal sArchivePath As String, ByVal sFile As String) As String
-        Dim sReturn As String = ""
-        sReturn = MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-remove", sFile}, "")
-        Return sReturn
+        Return MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-remove", sFile}, "")
     End Function
 
     ''' <summary>
@@ -59,51 +51,37 @@ Public Class ArchiveTool
     ''' holds four entries. Database builds its array the same way.
     ''' </summary>
     Shared Function Extract(ByVal sExePath As String, ByVal sArchivePath As String, ByVal sLocation As String, Optional ByVal sFile As String = "") As String
-        Dim sReturn As String = ""
-        sReturn = MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-extract", sLocation, sFile}, "")
-        Return sReturn
+        Return MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-extract", sLocation, sFile}, "")
     End Function
 
     Shared Function Database(ByVal sExePath As String, ByVal sArchivePath As String, ByVal sLocation As String, Optional ByVal sFile As String = "") As String
-        Dim sReturn As String = ""
-        sReturn = MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-database", sLocation, sFile}, "")
-        Return sReturn
+        Return MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-database", sLocation, sFile}, "")
     End Function
 
     ''' <summary>
     ''' The switch is followed by sFile and then sBase, with no compression level.
     ''' </summary>
     Shared Function RemoveMissing(ByVal sExePath As String, ByVal sArchivePath As String, ByVal sFile As String, sBase As String) As String
-        Dim sReturn As String = ""
-        sReturn = MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-removeMissing", sFile, sBase}, "")
-        Return sReturn
+        Return MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-removeMissing", sFile, sBase}, "")
     End Function
 
     Shared Function Compact(ByVal sExePath As String, ByVal sArchivePath As String) As String
-        Dim sReturn As String = ""
-        sReturn = MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-compact"}, "")
-        Return sReturn
+        Return MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-compact"}, "")
     End Function
 
     Shared Function List(ByVal sExePath As String, ByVal sArchivePath As String) As String
-        Dim sReturn As String = ""
-        sReturn = MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-list"}, "")
-        Return sReturn
+        Return MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-list"}, "")
     End Function
 
     Shared Function Stats(ByVal sExePath As String, ByVal sArchivePath As String) As String
-        Dim sReturn As String = ""
-        sReturn = MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-stats"}, "")
-        Return sReturn
+        Return MiscFunctions.RunProcess(sExePath, New String() {sArchivePath, "-stats"}, "")
     End Function
 
     ''' <summary>
     ''' This is the only call without an archive path, so the switch is the first argument.
     ''' </summary>
     Shared Function Help(ByVal sExePath As String) As String
-        Dim sReturn As String = ""
-        sReturn = MiscFunctions.RunProcess(sExePath, New String() {"-help"}, "")
-        Return sReturn
+        Return MiscFunctions.RunProcess(sExePath, New String() {"-help"}, "")
     End Function
 
 End Class
