@@ -140,8 +140,8 @@ Public Class MiscFunctions
     ''' </summary>
     Public Shared Sub CreateNewArchive(sArchivePath As String)
 
-        Using H As New FileStream(sArchivePath, FileMode.Create, FileAccess.Write)
-            Dim hBinaryWriter As New BinaryWriter(H)
+        Using hStream As New FileStream(sArchivePath, FileMode.Create, FileAccess.Write)
+            Dim hBinaryWriter As New BinaryWriter(hStream)
 
             hBinaryWriter.BaseStream.Position = 0
             ' The zero fill comes first so the file is already 2048 bytes when its length is
@@ -340,7 +340,7 @@ Public Class MiscFunctions
 
     Public Shared Sub IniWrite(sFilePath As String, sSection As String, sKey As String, sValue As String)
 
-        Dim lCall As Long = WindowsAPI.NativeMethods.WritePrivateProfileString(sSection, sKey, sValue, sFilePath)
+        WindowsAPI.NativeMethods.WritePrivateProfileString(sSection, sKey, sValue, sFilePath)
 
     End Sub
 
@@ -349,7 +349,7 @@ Public Class MiscFunctions
         Dim hBuilder As New System.Text.StringBuilder(255)
         ' The buffer holds 255 characters, so longer values are cut short. A missing key or file
         ' yields "".
-        Dim lCall As Integer = WindowsAPI.NativeMethods.GetPrivateProfileString(sSection, sKey, "", hBuilder, 255, sFilePath)
+        WindowsAPI.NativeMethods.GetPrivateProfileString(sSection, sKey, "", hBuilder, 255, sFilePath)
 
         Return hBuilder.ToString()
 
