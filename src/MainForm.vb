@@ -223,15 +223,15 @@ Public Class MainForm
                     ' Check dir
                     If Directory.Exists(dir) Then
                         ' This box is modal, so the tool starts only after the user closes it.
-                        Dim pmsg As MsgBoxResult = MsgBox("Extracting database records, please wait...", MsgBoxStyle.OkOnly, "Extract")
+                        MsgBox("Extracting database records, please wait...", MsgBoxStyle.OkOnly, "Extract")
 
                         ' Start process and get its handle
-                        Dim psi As Process = MiscFunctions.RunProcess(xArchiveToolExePath, MiscFunctions.QuoteString(selfn) & " -database " _
+                        Dim hProcess As Process = MiscFunctions.RunProcess(xArchiveToolExePath, MiscFunctions.QuoteString(selfn) & " -database " _
                                             & MiscFunctions.QuoteString(dir), "", ProcessWindowStyle.Normal)
 
                         ' Wait for exit
-                        psi.WaitForExit()
-                        psi.Close()
+                        hProcess.WaitForExit()
+                        hProcess.Close()
 
                         MsgBox("Extract complete.", MsgBoxStyle.Information, "Extract")
                     End If
@@ -900,7 +900,7 @@ Public Class MainForm
     Private Sub DropTimer_Tick(sender As Object, e As EventArgs) Handles DropTimer.Tick
 
         Try
-            Dim btn As Boolean = False
+            Dim buttonReleased As Boolean = False
 
             ' Has drop-operation completed? (depends on which mousebutton was
             ' pressed to initiate the operation)
@@ -908,14 +908,14 @@ Public Class MainForm
                 Not WindowsAPI.IsKeyPressed(WindowsAPI.VirtualKeyStates.VK_LBUTTON) Then
                 ' Each branch is true only for the button recorded at drag start. Releasing the
                 ' other button does not end the wait.
-                btn = True
+                buttonReleased = True
 
             ElseIf xMouseButtonPressed = MouseButtons.Right AndAlso _
                 Not WindowsAPI.IsKeyPressed(WindowsAPI.VirtualKeyStates.VK_RBUTTON) Then
-                btn = True
+                buttonReleased = True
             End If
 
-            If btn Then
+            If buttonReleased Then
                 ' if the mouse button has been left or right released,
                 ' the drag-n-drop operation has completed now
 
@@ -1119,17 +1119,17 @@ Public Class MainForm
 
                 ' Get archive listing
                 Dim list As String = ArchiveTool.List(xArchiveToolExePath, xSelectedArchivePath)
-                Dim listsb As List(Of String) = MiscFunctions.StringToList(list, False)
+                Dim entries As List(Of String) = MiscFunctions.StringToList(list, False)
 
                 ' Set column header text
                 ListView1.Columns(0).Text = Path.GetFileName(xSelectedArchivePath)
 
                 'Set list
-                For index As Integer = 0 To listsb.Count - 1
+                For index As Integer = 0 To entries.Count - 1
                     Dim lvi As New ListViewItem
                     ' Item names are 1-based: the first entry is ListView1_ListViewItem1.
                     lvi.Name = "ListView1_ListViewItem" & (index + 1)
-                    lvi.Text = listsb(index)
+                    lvi.Text = entries(index)
                     ListView1.Items.Add(lvi)
                 Next
 
