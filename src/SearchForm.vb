@@ -17,19 +17,19 @@ Public NotInheritable Class SearchForm
             Dim searchQuery As String
             Dim matchCase As Boolean
             Dim matchWord As Boolean
-            Dim searchDepth As Integer
+            Dim startIndex As Integer
             Dim i As Integer
 
             searchQuery = FindWhatComboBox.Text
-            searchDepth = 0
+            startIndex = 0
 
             ' Next search starts just after the last entry in SelectedItems. With 5 items and
             ' index 4 selected, 4 + 1 = 5 is past the end, so it goes back to 0.
             If MainForm.ListView1.SelectedItems.Count > 0 Then
-                Dim lastIndex As Integer = MainForm.ListView1.SelectedItems.Count
-                searchDepth = MainForm.ListView1.Items.IndexOf(MainForm.ListView1.SelectedItems(lastIndex - 1)) + 1
-                If searchDepth > MainForm.ListView1.Items.Count - 1 Then
-                    searchDepth = 0
+                Dim selectedCount As Integer = MainForm.ListView1.SelectedItems.Count
+                startIndex = MainForm.ListView1.Items.IndexOf(MainForm.ListView1.SelectedItems(selectedCount - 1)) + 1
+                If startIndex > MainForm.ListView1.Items.Count - 1 Then
+                    startIndex = 0
                 End If
             End If
 
@@ -39,7 +39,7 @@ Public NotInheritable Class SearchForm
 
             ' The scan runs only to the end of the list. Earlier items are reached only through
             ' the reset to 0 above.
-            For i = searchDepth To MainForm.ListView1.Items.Count - 1
+            For i = startIndex To MainForm.ListView1.Items.Count - 1
                 matchFound = False
                 Dim itemText As String = MainForm.ListView1.Items(i).Text
 
