@@ -104,21 +104,21 @@ Public Class WindowsAPI
     Public Shared Function GetActiveWindowHandle() As IntPtr
         Try
             Dim hWindow As IntPtr = IntPtr.Zero
-            Dim sLength As Integer = 256
+            Dim nMaxCount As Integer = 256
             ' The buffer holds 256 characters, and GetWindowText counts the terminating null in
             ' nMaxCount, so at most 255 title characters are copied.
-            Dim szCaption As String = New String(New Char(sLength - 1) {})
-            Dim nETC As Integer
+            Dim szCaption As String = New String(New Char(nMaxCount - 1) {})
+            Dim nTitleLength As Integer
 
             'get the current window handle
             hWindow = NativeMethods.GetForegroundWindow()
 
             'get the active window title
-            nETC = NativeMethods.GetWindowText(hWindow, szCaption, sLength)
+            nTitleLength = NativeMethods.GetWindowText(hWindow, szCaption, nMaxCount)
 
             ' A handle is returned only for a window with a non-empty title; otherwise the
             ' function ends without a return and yields IntPtr.Zero.
-            If nETC > 0 Then
+            If nTitleLength > 0 Then
                 Return hWindow
             End If
         Catch e As Exception
@@ -150,8 +150,7 @@ Public Class WindowsAPI
                     Dim strURL As String = item.LocationURL()
 
                     If Uri.IsWellFormedUriString(strURL, UriKind.RelativeOrAbsolute) = True Then
-                        Dim x As New Uri(strURL)
-                        strURL = x.LocalPath
+                        strURL = New Uri(strURL).LocalPath
                     End If
 
                     Return strURL
